@@ -61,6 +61,33 @@ Partial Public Class CLN__STD
     End Structure
 
     ''' <summary>
+    ''' Follows the Win32 PRINTDLG layout. It is a class, so PrintDlg gets a pointer to it and writes
+    ''' the chosen handles and pages back into the same instance.
+    ''' </summary>
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)> _
+    Public Class PRINTDLG_TYPE
+        Public lStructSize As Integer
+        Public hwndOwner As IntPtr
+        Public hDevMode As IntPtr
+        Public hDevNames As IntPtr
+        Public hDC As IntPtr
+        Public Flags As Integer
+        Public nFromPage As Short
+        Public nToPage As Short
+        Public nMinPage As Short
+        Public nMaxPage As Short
+        Public nCopies As Short
+        Public hInstance As IntPtr
+        Public lCustData As IntPtr
+        Public lpfnPrintHook As IntPtr
+        Public lpfnSetupHook As IntPtr
+        Public lpPrintTemplateName As String
+        Public lpSetupTemplateName As String
+        Public hPrintTemplate As IntPtr
+        Public hSetupTemplate As IntPtr
+    End Class
+
+    ''' <summary>
     ''' The pointers pass to native code unchanged, so any memory behind them must stay valid for
     ''' the whole call.
     ''' </summary>

@@ -94,6 +94,25 @@ Partial Public Class CLN__STD
         End Get
     End Property
 
+    ''' <summary>
+    ''' Adapts the T-SQL of the regedit queries to the database: 0 is SQL Server and keeps the text,
+    ''' 1 is SQLite, where "SELECT TOP n ..." becomes "SELECT ... LIMIT n".
+    ''' </summary>
+    Public Shared Function ParseSql(ByVal strSql As String, ByVal nTipoDb As Integer) As String
+        If nTipoDb <> 1 Then Return strSql
+        Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(strSql, "^(\s*SELECT\s+)TOP\s+(\d+)\s+", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        If Not m.Success Then Return strSql
+        Return m.Groups(1).Value & strSql.Substring(m.Length) & " LIMIT " & m.Groups(2).Value
+    End Function
+
+    ''' <summary>
+    ''' A profile that is not a plain connection string is encoded; it is not read here, and the
+    ''' error goes to the caller's handler.
+    ''' </summary>
+    Public Shared Sub Decodifica(ByRef strConn As String)
+        Throw New Exception("BN__STD.Decodifica: il profilo è codificato e non può essere letto")
+    End Sub
+
     Public Shared Function SystemName() As String
         Return My.Computer.Info.OSFullName
     End Function
