@@ -53,8 +53,8 @@ Public Class Win32_Printer
 
 
     ''' <summary>
-    ''' Returns Nothing for null input or an unlisted type such as Boolean; SetValue then leaves
-    ''' value-type fields at their default.
+    ''' Returns Nothing for null input or an unlisted type; SetValue then leaves value-type fields at
+    ''' their default.
     ''' </summary>
     Private Shared Function ConvertValue(value As Object, type As Type) As Object
 
@@ -71,6 +71,8 @@ Public Class Win32_Printer
                 Return Convert.ToInt32(value)
             ElseIf type Is GetType(Short) Then
                 Return Convert.ToInt16(value)
+            ElseIf type Is GetType(Boolean) Then
+                Return Convert.ToBoolean(value)
             ElseIf type Is GetType(String) Then
                 Return value.ToString()
             ElseIf type Is GetType(PrinterStatus) Then
