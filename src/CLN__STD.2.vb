@@ -332,7 +332,7 @@ Partial Public Class CLN__STD
                 ' doubled twice.
                 While True
                     strTmp = strTmp.Replace("''", "'")
-                    If strTmp.IndexOf("''") <= 0 Then Exit While
+                    If strTmp.IndexOf("''") < 0 Then Exit While
                 End While
                 strTmp = strTmp.Replace("'", "''")
                 ' For example ab"c gives 'ab''c'. Text that already starts with a quote is not
@@ -379,9 +379,9 @@ Partial Public Class CLN__STD
             For i = 0 To strValueWithoutWildcards.Length - 1
                 c = strValueWithoutWildcards(i)
                 ' In a SQL Server LIKE pattern a character in brackets matches itself, so "a%b"
-                ' becomes "a[%]b". The result has no surrounding quotes or wildcards; the caller
-                ' adds them.
-                If c = "*" Or c = "%" Or c = "[" Or c = "]" Then
+                ' becomes "a[%]b" and "a_b" becomes "a[_]b". The result has no surrounding quotes or
+                ' wildcards; the caller adds them.
+                If c = "*" Or c = "%" Or c = "_" Or c = "[" Or c = "]" Then
                     sb.Append("[").Append(c).Append("]")
                 ElseIf c = "'" Then
                     ' Quotes are doubled here already, so passing the result through CStrSQL would

@@ -365,6 +365,8 @@ Partial Public Class CLN__STD
 
         Catch ex As Exception
             ' exception handler
+            If sqldr IsNot Nothing Then sqldr.Close()
+            If sqlconn IsNot Nothing Then sqlconn.Close()
             If File.Exists(Dir + "\BusNetBatch_" + System.Diagnostics.Process.GetCurrentProcess.Id.ToString + ".log") Then
                 WriteMsgBoxToLog("Error reading Windows registry (System " & IIf(softwareName <> "", "64", "32").ToString & " bit)" & vbCrLf & _
                 "Error: " & ex.ToString)
@@ -535,6 +537,7 @@ Partial Public Class CLN__STD
 
         Catch ex As Exception
             ' exception handler
+            If sqlconn IsNot Nothing Then sqlconn.Close()
 
             If File.Exists(Dir + "\BusNetBatch_" + System.Diagnostics.Process.GetCurrentProcess.Id.ToString + ".log") Then
                 WriteMsgBoxToLog("Error writing Windows registry" & vbCrLf & _

@@ -110,9 +110,9 @@ Partial Public Class CLN__STD
             End If
 
             ' If the settings are already in the requested scope (2 = per-user, 1 = machine-wide),
-            ' it returns True without writing anything.
-            If GetSettingRegPerUser = 2 And baUtente Then Return True
-            If GetSettingRegPerUser = 1 And Not baUtente Then Return True
+            ' it closes the connection and returns True without writing anything.
+            If GetSettingRegPerUser = 2 And baUtente Then cnSetting.Close() : Return True
+            If GetSettingRegPerUser = 1 And Not baUtente Then cnSetting.Close() : Return True
             ' A scope of 0 cannot be switched, so it fails and reports through the catch block.
             If GetSettingRegPerUser = 0 Then Throw New System.Exception(vbCrLf & "BN__STD.SettingRegChange: Non è possibile cambiare tipo di installazione di Business perchè il registro non è contenuto in Arcproc")
 
@@ -216,7 +216,10 @@ Partial Public Class CLN__STD
                 strAllDoc = objStreamReader.ReadToEnd
                 objStreamReader.Close()
 
-                nPos = strAllDoc.IndexOf(lMsgId.ToString & ":")
+                ' The id counts only at the start of the file or after an entry's *-*, so 1 does
+                ' not match inside 11 or 21.
+                Dim mId As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(strAllDoc, "(^|\*-\*)\s*" & lMsgId.ToString & ":")
+                nPos = IIf(mId.Success, mId.Index, -1)
 
                 If nPos > -1 Then
                     nPos = strAllDoc.IndexOf(":", nPos) + 1

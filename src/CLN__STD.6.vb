@@ -119,7 +119,7 @@ Partial Public Class CLN__STD
                 End Select
             End If
             Try
-                Dim objSR As New StreamReader(strServerDir & "\script\DLLMAP.INI")
+                Using objSR As New StreamReader(strServerDir & "\script\DLLMAP.INI")
                 Do While Not objSR.EndOfStream
                     strTmp = objSR.ReadLine
                     ' Lines containing "*" are only compared by their second "|" field. Lines with
@@ -146,13 +146,13 @@ Partial Public Class CLN__STD
                         End If
                     End If
                 Loop
-                objSR.Close()
+                End Using
             Catch
 
             End Try
             Try
                 If System.IO.File.Exists(strServerDir & "\script\DLLMAPEX.INI") = True Then
-                    Dim objSR As New StreamReader(strServerDir & "\script\DLLMAPEX.INI")
+                    Using objSR As New StreamReader(strServerDir & "\script\DLLMAPEX.INI")
                     Do While Not objSR.EndOfStream
                         strTmp = objSR.ReadLine
                         ' Unlike DLLMAP.INI, every line of this optional file is compared whole,
@@ -164,7 +164,7 @@ Partial Public Class CLN__STD
                             If bCustom Then GoTo OutFnc
                         End If
                     Loop
-                    objSR.Close()
+                    End Using
                 End If
             Catch
 

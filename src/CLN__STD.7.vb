@@ -285,7 +285,7 @@ Partial Public Class CLN__STD
     Public Shared Sub CalcolaDifferenzeTempi(ByVal dtStart As DateTime, ByVal dtEnd As DateTime, ByRef strDiff As String)
         Dim ts As TimeSpan = dtEnd.Subtract(dtStart)
         strDiff = ts.Seconds.ToString("00") + "." + ts.Milliseconds.ToString("000")
-        If ts.Minutes <> 0 Then
+        If ts.Minutes <> 0 Or ts.Hours <> 0 Then
             strDiff = ts.Minutes.ToString("00") + "." + strDiff
         End If
         If ts.Hours <> 0 Then

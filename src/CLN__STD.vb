@@ -22,7 +22,7 @@ Partial Public Class CLN__STD
 
     Private Const SWP_HIDEWINDOW As Integer = &H80
     Private Const SWP_SHOWWINDOW As Integer = &H40
-    Private Const WTS_CURRENT_SERVER_HANDLE As Integer = -1
+    Private Const WTS_CURRENT_SERVER_HANDLE As Integer = 0
 
 
 #Region "definizioni costanti"
@@ -697,7 +697,7 @@ Partial Public Class CLN__STD
     ''' more than the public structure because of driver data. Allocate that size before asking for
     ''' output. A negative return means failure.
     ''' </summary>
-    Public Declare Auto Function DocumentProperties Lib "winspool.drv" Alias "DocumentPropertiesA" (ByVal hwnd As IntPtr, ByVal hPrinter As IntPtr, <MarshalAs(UnmanagedType.LPStr)> ByVal pDeviceNameg As String, ByVal pDevModeOutput As IntPtr, ByRef pDevModeInput As IntPtr, ByVal fMode As Integer) As Integer
+    Public Declare Auto Function DocumentProperties Lib "winspool.drv" Alias "DocumentPropertiesA" (ByVal hwnd As IntPtr, ByVal hPrinter As IntPtr, <MarshalAs(UnmanagedType.LPStr)> ByVal pDeviceNameg As String, ByVal pDevModeOutput As IntPtr, ByVal pDevModeInput As IntPtr, ByVal fMode As Integer) As Integer
     ''' <summary>
     ''' Call this twice. The first call with dwBuf 0 returns False and fills dwNeeded; the second
     ''' passes a buffer of dwNeeded bytes. dwLevel decides the structure layout written to pPrinter.
@@ -757,7 +757,7 @@ Partial Public Class CLN__STD
 
     Public Const DM_MODIFY = 8
     Public Const DM_COPY = 2
-    Public Const DM_COLLATE As Integer = &H8000S
+    Public Const DM_COLLATE As Integer = &H8000
 
     ''' <summary>
     ''' These are fMode values. DM_OUT_BUFFER writes the printer's DEVMODE to the output buffer, and
@@ -796,7 +796,7 @@ Partial Public Class CLN__STD
     Public Const PD_ENABLEPRINTTEMPLATE As Short = &H4000S
     Public Const PD_ENABLEPRINTTEMPLATEHANDLE = &H10000
     Public Const PD_ENABLESETUPHOOK As Short = &H2000S
-    Public Const PD_ENABLESETUPTEMPLATE As Short = &H8000S
+    Public Const PD_ENABLESETUPTEMPLATE As Integer = &H8000
     Public Const PD_ENABLESETUPTEMPLATEHANDLE = &H20000
     Public Const PD_HIDEPRINTTOFILE = &H100000
     Public Const PD_NONETWORKBUTTON = &H200000

@@ -2,7 +2,7 @@ Imports System.Management
 
 ''' <summary>
 ''' GetList fills each public field from the WMI property of the same name, so a field without a
-''' matching property breaks the lookup.
+''' matching property breaks the lookup. DefaultPrinter and Status are the exceptions.
 ''' </summary>
 Public Class Win32_Printer
     Public DriverName As String
@@ -29,8 +29,10 @@ Public Class Win32_Printer
             ' Default is a reserved word in VB, so this property goes into DefaultPrinter and is
             ' skipped in the loop below; a null value gives False.
             printer.DefaultPrinter = CBool(managementPrinter.Item("Default"))
+            ' WMI's Status is text ("OK", "Degraded"); the numeric code is in PrinterStatus.
+            printer.Status = ConvertValue(managementPrinter.Item("PrinterStatus"), GetType(PrinterStatus))
             For Each propertyInfo As Reflection.FieldInfo In GetType(Win32_Printer).GetFields()
-                If propertyInfo.Name <> "DefaultPrinter" Then
+                If propertyInfo.Name <> "DefaultPrinter" And propertyInfo.Name <> "Status" Then
                     propertyInfo.SetValue(printer, ConvertValue(managementPrinter.Item(propertyInfo.Name), propertyInfo.FieldType))
                 End If
             Next

@@ -51,11 +51,11 @@ Public Class DeviceTests
         Dim strFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "wmi.xml")
         File.WriteAllText(strFile,
             "<WMI><Win32_Printer><Name>Laser</Name><DriverName>PCL6</DriverName><Location>Ufficio</Location>" &
-            "<Network>false</Network><PortName>USB001</PortName><ServerName /><Status>3</Status>" &
-            "<WorkOffline>false</WorkOffline><Default>true</Default></Win32_Printer>" &
+            "<Network>false</Network><PortName>USB001</PortName><ServerName /><Status>OK</Status>" &
+            "<PrinterStatus>3</PrinterStatus><WorkOffline>false</WorkOffline><Default>true</Default></Win32_Printer>" &
             "<Win32_Printer><Name>\\srv\Rete</Name><DriverName>PS</DriverName><Network>true</Network>" &
-            "<PortName>IP_10</PortName><ServerName>\\srv</ServerName><Status>Offline</Status>" &
-            "<WorkOffline>true</WorkOffline></Win32_Printer></WMI>")
+            "<PortName>IP_10</PortName><ServerName>\\srv</ServerName><Status>Degraded</Status>" &
+            "<PrinterStatus>7</PrinterStatus><WorkOffline>true</WorkOffline></Win32_Printer></WMI>")
         Try
             Dim list As List(Of Win32_Printer) = Win32_Printer.GetList()
             Assert.Equal(2, list.Count)

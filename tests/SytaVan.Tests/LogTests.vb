@@ -23,7 +23,7 @@ Public Class LogTests
         Assert.Equal("Manca a.txt", CLN__STD.TraduciMessaggio("PRG", strIntDir, "EN", 5, "Manca |a.txt|"))
         Assert.Equal("5:Manca |a.txt|*-*", File.ReadAllText(strFile).Trim)
 
-        File.WriteAllText(strFile, "7:File |f| not found in |d|.*-*" & vbCrLf)
+        File.WriteAllText(strFile, "17:Altro*-*" & vbCrLf & "7:File |f| not found in |d|.*-*" & vbCrLf)
         Assert.Equal("File a.txt not found in C:.", CLN__STD.TraduciMessaggio("PRG", strIntDir, "EN", 7, "Manca |a.txt| in |C:|"))
         Assert.Equal("Nuovo b", CLN__STD.TraduciMessaggio("PRG", strIntDir, "EN", 8, "Nuovo |b|"))
         Assert.EndsWith("8:Nuovo |b|*-*", File.ReadAllText(strFile).Trim)

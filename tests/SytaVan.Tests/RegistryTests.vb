@@ -107,6 +107,12 @@ Public Class RegistryTests
         Assert.Equal(1L, Rows("*"))
         Assert.Equal(0L, Rows(Environment.UserName))
         Assert.Equal("1", Exec("SELECT re_valprop FROM regedit WHERE re_nomprop = 'SystemInst'"))
+
+        ' Already machine-wide: nothing moves, and the connection it opened is closed again.
+        Dim nOpen As Long = SQLiteConnection.OpenCount - SQLiteConnection.CloseCount
+        Assert.True(CLN__STD.SettingRegChange("SW", "prof", False))
+        Assert.Equal(nOpen, SQLiteConnection.OpenCount - SQLiteConnection.CloseCount)
+        Assert.Equal(1L, Rows("*"))
     End Sub
 
     <Fact>

@@ -54,6 +54,7 @@ Public Class ValueTests
         Assert.Equal("'2026-3-5 08:07:06'", CLN__STD.CDataOraSQL(New DateTime(2026, 3, 5, 8, 7, 6)))
         Assert.Equal("DATEVALUE(""05/03/2026"")", CLN__STD.CDataSQLAccess("05/03/2026"))
         Assert.Equal("a[%]b[*]''c", CLN__STD.SOLNONEXTraduciLikeValue("a%b*'c"))
+        Assert.Equal("a[_]b", CLN__STD.SOLNONEXTraduciLikeValue("a_b"))
     End Sub
 
     <Fact>
