@@ -60,7 +60,7 @@ Partial Public Class CLN__STD
                                   vbCrLf & "Type/Name/Matr/User database: " & vettAInfo(0) & " - " & vettAInfo(1) & " - " & vettAInfo(2) & " - " & vettAInfo(3)
          End If
 
-         strErrore = strErrore & vbCrLf & "".PadLeft(tabcatc, "-") & vbCrLf & vbCrLf & "Error: " & vbCrLf & vbCrLf
+         strErrore = strErrore & vbCrLf & "".PadLeft(80, "-") & vbCrLf & vbCrLf & "Error: " & vbCrLf & vbCrLf
 
          ' ToString begins with the full type name and a colon. Cutting at the first colon and
          ' keeping what follows the last dot turns "System.Data.SqlClient.SqlException: ..." into
@@ -105,7 +105,7 @@ Partial Public Class CLN__STD
                   If intposizione > -1 Then
                      ' Details are cut 89 characters before "*Reference*:", which takes in the
                      ' separator the reference block puts ahead of that marker (three line breaks,
-                     ' tabcatc dashes, one line break), so the message part ends before it.
+                     ' 80 dashes, one line break), so the message part ends before it.
                      strDettagliAdd = strSourceError.Substring(intposizione - 89)
                      strSourceError = strSourceError.Substring(0, intposizione - 89)
                   End If
@@ -253,8 +253,8 @@ Partial Public Class CLN__STD
 
          ' User errors get no more-information section, no trace and no log entry.
          If Not bUserError Then
-            If strMoreInformation <> "" Then strErrore = strErrore & vbCrLf & "".PadLeft(tabcatc, "-") & vbCrLf & "More informations: " & vbCrLf & strMoreInformation & vbCrLf
-            strErrore = strErrore & vbCrLf & "".PadLeft(tabcatc, "-") & vbCrLf & "Error occurred in :"
+            If strMoreInformation <> "" Then strErrore = strErrore & vbCrLf & "".PadLeft(80, "-") & vbCrLf & "More informations: " & vbCrLf & strMoreInformation & vbCrLf
+            strErrore = strErrore & vbCrLf & "".PadLeft(80, "-") & vbCrLf & "Error occurred in :"
 
             ' The trace is kept from the first SytaVan frame on, with parameter lists removed as
             ' above.
@@ -277,7 +277,7 @@ Partial Public Class CLN__STD
                   ' Any failure while the reference details are gathered is swallowed, and the
                   ' text stays without them.
                   GetFileVersion(False, objClasse, objClasse.oapp.serverdir, strFileVersion)
-                  strNomeComp = vbCrLf & vbCrLf & vbCrLf & "".PadLeft(tabcatc, "-") & vbCrLf & "*Reference*:" & vbCrLf & strFileVersion
+                  strNomeComp = vbCrLf & vbCrLf & vbCrLf & "".PadLeft(80, "-") & vbCrLf & "*Reference*:" & vbCrLf & strFileVersion
                   If Not IsWebApp() And Not IsBis() Then
                      'inserisco le opzioni di registro impostate solo su Windows
                      Dim rsapp As New DataTable
@@ -285,7 +285,7 @@ Partial Public Class CLN__STD
                      ' "_STD". PadRight(4) keeps Substring(4) from failing on short names.
                      objClasse.oApp.oMenu.GetGregOpzioni(objClasse.GetType.ToString.ToUpper.Replace("SYTAVAN", "").PadRight(4).Substring(4), rsapp)
 
-                     strNomeComp = strNomeComp & vbCrLf & vbCrLf & vbCrLf & "".PadLeft(tabcatc, "-") & vbCrLf & "*Opzioni di registro impostate:" & vbCrLf & "Opzione/dip. ute/dip. az/dip.doc/utente/azienda/tipodoc" & vbCrLf
+                     strNomeComp = strNomeComp & vbCrLf & vbCrLf & vbCrLf & "".PadLeft(80, "-") & vbCrLf & "*Opzioni di registro impostate:" & vbCrLf & "Opzione/dip. ute/dip. az/dip.doc/utente/azienda/tipodoc" & vbCrLf
                      For Each row As DataRow In rsapp.Rows
                         strNomeComp = strNomeComp & NTSCStr(row("rp_liv1")) + "." + NTSCStr(row("rp_liv2")) + "." + NTSCStr(row("rp_liv3")) + " / " + NTSCStr(row("rd_diput")) + "" + NTSCStr(row("rd_dipaz")) + "" + NTSCStr(row("rd_diptdoc")) + "/'" + NTSCStr(row("rp_idut")) + "' / '" + NTSCStr(row("rp_idaz")) + "' / '" + NTSCStr(row("rp_idtdoc")) + "' / " + NTSCStr(row("rp_nomprop")) + " = '" + NTSCStr(row("rp_valprop")) + "'" + vbCrLf
                      Next

@@ -12,1719 +12,1719 @@ Partial Public Class CLN__STD
     Public Shared Sub SOLNONEXSetParam(ByVal nTabe As Integer, ByRef nMaxLen As Integer, ByRef strFormatNum As String, ByRef dMinNum As Decimal, ByRef dMaxNum As Decimal, ByRef strPrgZoom As String)
         Try
             Select Case nTabe
-                Case 1
+                Case tabartico
                     nMaxLen = CodartMaxLen
                     strPrgZoom = "ZOOMARTICO"
 
-                Case 2
+                Case tabartfasi
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMARTFASI"
 
-                Case 3
+                Case tabanagra
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGRA"
 
-                Case 4
+                Case tabanagrac
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGRAC"
 
-                Case 5
+                Case tabanagraf
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGRAF"
 
-                Case 6
+                Case tabanagras
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGRAS"
 
-                Case 7
+                Case tabanagen
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGEN"
 
-                Case 8
+                Case tabdestdiv
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMDESTDIV"
 
-                Case 15     'destinazione diversa aggiunta su 3 indirizzi
+                Case tabanazul     'destinazione diversa aggiunta su 3 indirizzi
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMDESTDIV"
 
-                Case 9
+                Case tabanagpc
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGPC"
 
-                Case 10
+                Case tabcommess
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMCOMMESS"
 
-                Case 11
+                Case tabsubcomm
                     nMaxLen = 2
                     strPrgZoom = "ZOOMSUBCOMM"
 
-                Case 12
+                Case tabanagca
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGCA"
 
-                Case 13
+                Case tabtask
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTASK"
 
-                Case 14
+                Case tableads
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMLEADS"
 
-                Case 48
+                Case tababi
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 99999
                     strPrgZoom = "ZOOMABI"
 
-                Case 49
+                Case tababicab
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 99999
                     strPrgZoom = "ZOOMABICAB"
 
-                Case 50
+                Case tabacmi
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABACMI"
 
-                Case 51
+                Case tabaext
                     nMaxLen = 1
                     strPrgZoom = "ZOOMTABAEXT"
 
-                Case 52
+                Case tabaggi
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 53
+                Case taballa
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 54
+                Case taballb
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 55
+                Case tabammi
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 56
-                    nMaxLen = tabanagca
+                Case tabanaz
+                    nMaxLen = 12
                     strPrgZoom = "ZOOMTABANAZ"
 
-                Case 57
+                Case tabappr
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABAPPR"
 
-                Case 58
+                Case tabarea
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABAREA"
 
-                Case 59
+                Case tabaspe
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABASPE"
 
-                Case 60
+                Case tabatec
                     nMaxLen = 6
                     strPrgZoom = "ZOOMTABATEC"
 
-                Case 61
+                Case tabatti
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = ""
 
-                Case 62
+                Case tabbanc
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABBANC"
 
-                Case 63
+                Case tabbilm
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABBILM"
 
-                Case 64
+                Case tabbotr
                     strFormatNum = "0"
                     nMaxLen = 1
                     dMinNum = 0
                     dMaxNum = 1
                     strPrgZoom = "ZOOMTABBOTR"
 
-                Case 65
+                Case tabcaaf
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 66
+                Case tabcacc
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCACC"
 
-                Case 67
+                Case tabcacd
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = ""
 
-                Case 68
+                Case tabcace
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCACE"
 
-                Case 69
+                Case tabcage
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCAGE"
 
-                Case 70
+                Case tabcalb
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 71
+                Case tabcama
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 72
+                Case tabcamc
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCAMC"
 
-                Case 73
+                Case tabcamf
                     nMaxLen = 6
                     strPrgZoom = ""
 
-                Case 74
+                Case tabcamp
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCAMP"
 
-                Case 75
+                Case tabcana
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCANA"
 
-                Case 76
+                Case tabcapa
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 77
+                Case tabcapi
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 78
+                Case tabcapl
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 79
+                Case tabcart
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 80
+                Case tabcatc
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 81
+                Case tabcate
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCATE"
 
-                Case 82
+                Case tabcatf
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 83
+                Case tabcatp
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 84
+                Case tabcatq
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCATQ"
 
-                Case 85
+                Case tabcatt
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 86
+                Case tabcauc
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCAUC"
 
-                Case 87
+                Case tabcaum
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCAUM"
 
-                Case 88
+                Case tabcaus
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCAUS"
 
-                Case 89
+                Case tabcbol
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 90
+                Case tabccag
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 91
+                Case tabccam
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 92
+                Case tabccat
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 93
+                Case tabccip
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 94
+                Case tabccrd
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 95
+                Case tabcdoc
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 96
+                Case tabcdur
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 97
+                Case tabcena
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCENA"
 
-                Case 98
+                Case tabcent
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCENT"
 
-                Case 99
+                Case tabcfam
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCFAM"
 
-                Case 100
+                Case tabcfat
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 101
+                Case tabcfga
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 102
+                Case tabcfgo
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 103
+                Case tabcfgs
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 104
+                Case tabcfoa
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 105
+                Case tabcgpa
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 106
+                Case tabcgrp
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 107
+                Case tabchia
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCHIA"
 
-                Case 108
+                Case tabchip
                     nMaxLen = 5
                     strPrgZoom = "ZOOMTABCHIP"
 
-                Case 109
+                Case tabcint
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 110
+                Case tabciva
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCIVA"
 
-                Case 111
+                Case tabclaq
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCLAQ"
 
-                Case 112
+                Case tabclas
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCLAS"
 
-                Case 113
+                Case tabclca
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCLCA"
 
-                Case 114
+                Case tabcldn
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCLDN"
 
-                Case 115
+                Case tabclic
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCLIC"
 
-                Case 116
+                Case tabcliq
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 117
+                Case tabcmdp
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCMPD"
 
-                Case 118
+                Case tabcmer
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCMER"
 
-                Case 119
+                Case tabcoce
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCOCE"
 
-                Case 120
+                Case tabcoga
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 121
+                Case tabcolo
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 122
+                Case tabconc
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 123
+                Case tabconf
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCONF"
 
-                Case 124
+                Case tabcont
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABCONT"
 
-                Case 125
+                Case tabcope
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCOPE"
 
-                Case 126
+                Case tabcorg
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCORG"
 
-                Case 127
+                Case tabcove
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCOVE"
 
-                Case 128
+                Case tabcovg
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCOVG"
 
-                Case 129
+                Case tabcovp
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCOVP"
 
-                Case 130
+                Case tabcpag
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCPAG"
 
-                Case 131
+                Case tabcpar
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCPAR"
 
-                Case 132
+                Case tabcpcl
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCPCL"
 
-                Case 133
+                Case tabcptr
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCPTR"
 
-                Case 134
+                Case tabcral
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCRAL"
 
-                Case 135
+                Case tabcred
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 136
+                Case tabcrgp
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 137
+                Case tabcsar
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCSAR"
 
-                Case 138
+                Case tabcscl
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCSCL"
 
-                Case 139
+                Case tabcset
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCSET"
 
-                Case 140
+                Case tabcsub
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCSUB"
 
-                Case 141
+                Case tabctaf
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCTAF"
 
-                Case 142
+                Case tabctas
                     nMaxLen = 18
                     strPrgZoom = "ZOOMTABCTAS"
 
-                Case 143
+                Case tabctaz
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCTAZ"
 
-                Case 144
+                Case tabctct
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABCTCT"
 
-                Case 145
+                Case tabctpt
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 146
+                Case tabctqp
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 147
+                Case tabctqs
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 148
+                Case tabctri
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 149
+                Case tabctru
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 150
+                Case tabctsf
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 151
+                Case tabctul
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 152
+                Case tabcurg
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 153
+                Case tabcval
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 154
+                Case tabcvuo
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCVUO"
 
-                Case 155
+                Case tabdcag
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 156
+                Case tabdccl
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 157
+                Case tabdcge
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 158
+                Case tabdfor
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABDFOR"
 
-                Case 159
+                Case tabdich
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 160
+                Case tabdimd
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABIMD"
 
-                Case 161
+                Case tabdira
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABDIRA"
 
-                Case 162
+                Case tabdire
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABDIRE"
 
-                Case 163
+                Case tabdpro
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABDPRO"
 
-                Case 164
+                Case tabdsed
                     strFormatNum = "0"
                     nMaxLen = 2
                     dMinNum = 0
                     dMaxNum = 99
                     strPrgZoom = "ZOOMTABDSED"
 
-                Case 165
+                Case tabdtge
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 166
+                Case tabduri
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 167
+                Case tabdwim
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 32000
                     strPrgZoom = "ZOOMTABDWIM"
 
-                Case 168
+                Case tabenas
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABENAS"
 
-                Case 169
+                Case tabenpa
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 170
+                Case tabesco
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABESCO"
 
-                Case 171
+                Case tabespr
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABESPR"
 
-                Case 172
+                Case tabform
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABFORM"
 
-                Case 173
+                Case tabgmer
                     strFormatNum = "0"
                     nMaxLen = 2
                     dMinNum = 0
                     dMaxNum = 99
                     strPrgZoom = "ZOOMTABGMER"
 
-                Case 174
+                Case tabgrce
                     strFormatNum = "0"
                     nMaxLen = 2
                     dMinNum = 0
                     dMaxNum = 99
                     strPrgZoom = "ZOOMTABGRCE"
 
-                Case 175
+                Case tabgrua
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABGRUA"
 
-                Case 176
+                Case tabgruc
                     strFormatNum = "0"
                     nMaxLen = 1
                     dMinNum = 0
                     dMaxNum = 9
                     strPrgZoom = "ZOOMTABGRUC"
 
-                Case 177
+                Case tabimba
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABIMBA"
 
-                Case 178
+                Case tabimmd
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 179
+                Case tabimps
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 180
+                Case tabinai
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 181
+                Case tabinps
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 182
+                Case tabinsg
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 183
+                Case tabinst
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 184
+                Case tabiraa
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 185
+                Case tabirac
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 186
+                Case tabirar
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 187
+                Case tabirpe
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 188
+                Case tabista
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 189
+                Case tablava
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 190
+                Case tablavo
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABLAVO"
 
-                Case 191
+                Case tabling
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABLING"
 
-                Case 192
+                Case tablipe
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 193
+                Case tablist
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = -9
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABLIST"
 
-                Case 194
+                Case tablivq
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABLIVQ"
 
-                Case 195
+                Case tablmup
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABLMUP"
 
-                Case 196
+                Case tablpro
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABLPRO"
 
-                Case 197
+                Case tablsar
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABLSAR"
 
-                Case 198
+                Case tablsel
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABLSEL"
 
-                Case 199
+                Case tabmaca
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 99999
                     strPrgZoom = "ZOOMTABMACA"
 
-                Case 200
+                Case tabmaga
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABMAGA"
 
-                Case 201
+                Case tabmarc
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABMARC"
 
-                Case 202
+                Case tabmast
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 99999
                     strPrgZoom = ""
 
-                Case 203
+                Case tabmesg
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 204
+                Case tabmfpr
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABMFPR"
 
-                Case 205
+                Case tabmpor
                     nMaxLen = 1
                     strPrgZoom = "ZOOMTABMPOR"
 
-                Case 206
+                Case tabmsos
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABMSOS"
 
-                Case 207
+                Case tabngiu
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABNGIU"
 
-                Case 208
+                Case tabnntc
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABNNTC"
 
-                Case 209
+                Case tabnono
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 210
+                Case tabnote
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABNOTE"
 
-                Case 211
+                Case tabntra
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABNTRA"
 
-                Case 212
+                Case tabnuma
                     nMaxLen = 2
                     strPrgZoom = "ZOOMTABNUMA"
 
-                Case 213
+                Case tabnumg
                     nMaxLen = 2
                     strPrgZoom = "ZOOMTABNUMG"
 
-                Case 214
+                Case tabopes
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 215
+                Case tabpaga
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABPAGA"
 
-                Case 216
+                Case tabpcam
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABPCAM"
 
-                Case 217
-                    nMaxLen = tabanagca
+                Case tabpcon
+                    nMaxLen = 12
                     strPrgZoom = "ZOOMTABPCON"
 
-                Case 218
+                Case tabpdon
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABPDON"
 
-                Case 219
+                Case tabpeac
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 220
+                Case tabpece
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 221
+                Case tabpecg
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 222
+                Case tabpepa
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 223
+                Case tabperv
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABPERV"
 
-                Case 224
+                Case tabpeve
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 225
+                Case tabport
                     nMaxLen = 3
                     strPrgZoom = "ZOOMTABPORT"
 
-                Case 226
+                Case tabpqua
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABPQUA"
 
-                Case 227
+                Case tabprcr
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 228
+                Case tabprea
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 229
+                Case tabpres
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 230
+                Case tabprev
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABPREV"
 
-                Case 231
+                Case tabpriv
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 232
+                Case tabprog
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABPROG"
 
-                Case 233
+                Case tabprov
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 234
+                Case tabprve
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 235
+                Case tabpuce
                     nMaxLen = 8
                     strPrgZoom = "ZOOMTABPUCE"
 
-                Case 236
+                Case tabqass
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 237
+                Case tabragg
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABRAGG"
 
-                Case 238
+                Case tabrapp
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 239
+                Case tabrdim
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 240
+                Case tabregb
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 241
+                Case tabregi
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 242
+                Case tabrepa
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABREPA"
 
-                Case 243
+                Case tabrica
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 244
+                Case tabriel
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 245
+                Case tabrivi
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 246
+                Case tabrpeg
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 247
+                Case tabrsta
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABRSTA"
 
-                Case 248
+                Case tabrtac
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABRTAC"
 
-                Case 249
+                Case tabruaz
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABRUAZ"
 
-                Case 250
+                Case tabsatc
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 251
+                Case tabscpr
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 252
+                Case tabseta
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 99999
                     strPrgZoom = "ZOOMTABSETA"
 
-                Case 253
+                Case tabsett
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABSETT"
 
-                Case 254
+                Case tabsgme
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSGME"
 
-                Case 255
+                Case tabsiso
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSISO"
 
-                Case 256
+                Case tabsmel
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = ""
 
-                Case 257
+                Case tabsmer
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 258
+                Case tabsoca
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 259
+                Case tabspce
                     nMaxLen = 6
                     strPrgZoom = "ZOOMTABSPCE"
 
-                Case 260
+                Case tabspti
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 261
+                Case tabsstu
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 262
+                Case tabstac
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 263
+                Case tabstag
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSTAG"
 
-                Case 264
+                Case tabstat
                     nMaxLen = 3
                     strPrgZoom = "ZOOMTABSTAT"
 
-                Case 265
+                Case tabstes
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 266
+                Case tabstso
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSTSO"
 
-                Case 267
+                Case tabstud
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABSTUD"
 
-                Case 268
+                Case tabtaco
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTACO"
 
-                Case 269
+                Case tabtacq
                     nMaxLen = 1
                     strPrgZoom = "ZOOMTABTACQ"
 
-                Case 270
+                Case tabtagl
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTAGL"
 
-                Case 271
+                Case tabtcom
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABTCOM"
 
-                Case 272
+                Case tabtcon
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTCON"
 
-                Case 273
+                Case tabtdif
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABTDIF"
 
-                Case 274
+                Case tabtest
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 275
+                Case tabtimp
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABTIMP"
 
-                Case 276
+                Case tabtipa
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABTIPA"
 
-                Case 277
+                Case tabtitp
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 278
+                Case tabtits
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 279
+                Case tabtopc
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 280
+                Case tabtopp
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTOPP"
 
-                Case 281
+                Case tabtops
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 282
+                Case tabtpan
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 283
+                Case tabtpbf
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTPBF"
 
-                Case 284
+                Case tabtpce
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTPCE"
 
-                Case 285
+                Case tabtpco
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABTPCO"
 
-                Case 286
+                Case tabtpes
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 287
+                Case tabtpmo
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABTPMO"
 
-                Case 288
+                Case tabtpro
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABTPRO"
 
-                Case 289
+                Case tabtpse
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 290
+                Case tabtpsq
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABTPSQ"
 
-                Case 291
+                Case tabtpst
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 292
+                Case tabtrib
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABTRIB"
 
-                Case 293
+                Case tabtric
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABTRIC"
 
-                Case 294
+                Case tabtsca
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTSCA"
 
-                Case 295
+                Case tabttas
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTTAS"
 
-                Case 296
+                Case tabultc
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 297
+                Case tabumis
                     nMaxLen = 3
                     strPrgZoom = "ZOOMTABUMIS"
 
-                Case 298
+                Case tabunic
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
 
-                Case 299
+                Case tabusat
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABUSAT"
 
-                Case 300
+                Case tabvalf
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABVALF"
 
-                Case 301
+                Case tabvalu
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABVALU"
 
-                Case 302
+                Case tabvarc
                     Throw New Exception("CLN__STD.SOLNONEXSetParam: i valori non sono stati impostati per la costante '" & nTabe.ToString & "'")
-                Case 303
+                Case tabvari
                     strFormatNum = ""
                     nMaxLen = 6
                     strPrgZoom = "ZOOMTABVARI"
 
-                Case 304
+                Case tabvett
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABVETT"
 
-                Case 305
+                Case tabvpar
                     nMaxLen = 18
                     strPrgZoom = "ZOOMTABVPAR"
 
-                Case 306
+                Case tabzone
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABZONE"
 
-                Case 307
+                Case tabcomuni
                     nMaxLen = 5
                     strPrgZoom = "ZOOMCOMUNI"
 
-                Case 308
+                Case tabqpro
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABQPRO"
 
-                Case 309
+                Case tabanacesp
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANACESP"
 
-                Case 310
+                Case tabd7percip
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMD7PERCIP"
 
-                Case 311
+                Case tabdistbas
                     strFormatNum = ""
                     nMaxLen = CodartMaxLen
                     strPrgZoom = "ZOOMDISTBAS"
 
-                Case 312
+                Case tabopportun
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMOPPORTUN"
 
-                Case 313
+                Case tabalesets
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTIPIALERT"
 
-                Case 314
+                Case tabproc
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABPROC"
 
-                Case 315
+                Case tabstab
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABSTAB"
 
-                Case 316
+                Case tabgrlo
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABGRLO"
 
-                Case 317
+                Case tabcract
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMCRACT"
 
-                Case 318
+                Case tabchiam
                     strFormatNum = "0"
-                    nMaxLen = tabcommess
+                    nMaxLen = 10
                     dMinNum = 0
                     dMaxNum = 9999999999
                     strPrgZoom = "ZOOMCHIAMATE"
 
-                Case 319
+                Case profil
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMPROFIL"
 
-                Case 320
+                Case schtbl
                     strFormatNum = ""
                     nMaxLen = 30
                     strPrgZoom = ""
 
-                Case 321
+                Case proced
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMPROCED"
 
-                Case 322
-                    nMaxLen = tabcommess
+                Case tabelle
+                    nMaxLen = 10
                     strPrgZoom = "ZOOMTABELLE"
 
-                Case 323
-                    nMaxLen = tabanagca
+                Case tabpcca
+                    nMaxLen = 12
                     strPrgZoom = "ZOOMTABPCCA"
 
-                Case 324
+                Case tabgru2
                     strFormatNum = "0"
                     nMaxLen = 2
                     dMinNum = 0
                     dMaxNum = 99
                     strPrgZoom = "ZOOMTABGRU2"
 
-                Case 325
+                Case tabclc2
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABCLC2"
 
-                Case 326
+                Case tabmac2
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 99999
                     strPrgZoom = ""
 
-                Case 327
+                Case tabanagca2
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMANAGCA2"
 
-                Case 328
-                    nMaxLen = tabanagca
+                Case tabdica
+                    nMaxLen = 12
                     strPrgZoom = "ZOOMTABDICA"
 
-                Case 336
-                    nMaxLen = tabanagca
+                Case tabdicv
+                    nMaxLen = 12
                     strPrgZoom = "ZOOMTABDICV"
 
-                Case 329
+                Case tabtcdc
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTCDC"
-                Case 330
+                Case tabdriv
                     nMaxLen = 9
                     strPrgZoom = "ZOOMTABDRIV"
 
-                Case 331
+                Case tabcaca
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABCACA"
 
-                Case 332
+                Case tabvoca
                     nMaxLen = 9
                     strPrgZoom = "ZOOMTABVOCA"
 
-                Case 333
+                Case tabscbg
                     strFormatNum = "0"
                     nMaxLen = 3
                     dMinNum = 0
                     dMaxNum = 999
                     strPrgZoom = "ZOOMTABSCBG"
 
-                Case 334
+                Case tabescg
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABESCG"
 
-                Case 335
+                Case tabdivi
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABDIVI"
 
-                Case 337
+                Case tabscen
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSCEN"
 
-                Case 338
+                Case tabtcex
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTCEX"
 
-                Case 339
+                Case tabdime
                     strFormatNum = "0"
                     nMaxLen = 8
                     dMinNum = 0
                     dMaxNum = 99999999
                     strPrgZoom = "ZOOMCAMPIDIMENSIONI"
 
-                Case 340
+                Case tabrere
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABRERE"
 
-                Case 357
-                    nMaxLen = tabacmi
+                Case tabrepc
+                    nMaxLen = 50
                     strPrgZoom = "ZOOMTABREPC"
 
-                Case 358
+                Case tabsezd
                     strFormatNum = "0"
                     nMaxLen = 6
                     dMinNum = 0
                     dMaxNum = 999999
                     strPrgZoom = "ZOOMTABSEZD"
 
-                Case 341
+                Case tabreec
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0
                     dMaxNum = 99999
                     strPrgZoom = "ZOOMTABREEC"
 
-                Case 342
+                Case tabrepr
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABREPR"
 
-                Case 343
+                Case tabrecp
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABRECP"
 
-                Case 344
+                Case tabrett
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABRETT"
 
-                Case 345
+                Case tabtsla
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTSLA"
 
-                Case 346
+                Case tabtchi
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABTCHI"
 
-                Case 347
+                Case tabstpg
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSTPG"
 
-                Case 348
+                Case tabnaut
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABNAUT"
 
-                Case 349
+                Case tabprob
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMTABPROB"
 
-                Case 350
+                Case taberog
                     nMaxLen = 1
                     strPrgZoom = "ZOOMTABEROG"
 
-                Case 351
+                Case tabmodi
                     nMaxLen = 1
                     strPrgZoom = "ZOOMTABMODI"
 
-                Case 352
+                Case tabconfproc
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMPROCEDCONFIG"
 
-                Case 353
+                Case tabvfgr
                     nMaxLen = 2
                     strPrgZoom = "ZOOMTABVFGR"
 
-                Case 354
+                Case tabvfde
                     nMaxLen = 4
                     strPrgZoom = "ZOOMTABVFDE"
 
-                Case 355
+                Case tabretailartico
                     nMaxLen = CodartMaxLen
                     strPrgZoom = "ZOOMRETAILARTICO"
 
-                Case 356
+                Case tabretailanagra
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMRETAILANAGRA"
 
-                Case 359
+                Case tabcalop
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMCALOP"
 
-                Case 360
+                Case tabseat
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSEAT"
 
-                Case 361
+                Case tabstco
                     strFormatNum = "0"
                     nMaxLen = 4
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMTABSTCO"
 
-                Case 362
+                Case tabcontatti
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 999999999
                     strPrgZoom = "ZOOMCONTATTI"
 
-                Case 363
+                Case tabmodrich
                     strFormatNum = "0"
                     nMaxLen = 9
                     dMinNum = 0
                     dMaxNum = 9999
                     strPrgZoom = "ZOOMMODRICH"
 
-                Case 364
+                Case tabcpos
                     strFormatNum = "0"
                     nMaxLen = 5
                     dMinNum = 0

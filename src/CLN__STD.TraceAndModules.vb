@@ -255,9 +255,9 @@ Partial Public Class CLN__STD
                 ' text is truncated.
                 strApp.Append("|- " & (str & " ").PadRight(28, "-"c).Substring(0, 28) & "-|")
                 CalcolaDifferenzeTempi(NTSCDate(arDate.Item(0)), NTSCDate(arDate.Item(i)), str)
-                strApp.Append(str.PadLeft(tableads, " "c) & "|")
+                strApp.Append(str.PadLeft(14, " "c) & "|")
                 CalcolaDifferenzeTempi(NTSCDate(arDate.Item(i - 1)), NTSCDate(arDate.Item(i)), str)
-                strApp.AppendLine(str.PadLeft(tableads, " "c) & "|")
+                strApp.AppendLine(str.PadLeft(14, " "c) & "|")
             Next i
             strApp.AppendLine("|-------------------------------|--------------|--------------|")
             Dim SW As StreamWriter

@@ -705,8 +705,8 @@ Partial Public Class CLN__STD
 
     Public Shared Function IsWindowsTablet() As Boolean
         Dim nTemp As Integer
-        ' Systems with a major version below tabcommess (10) are never reported as tablets.
-        If System.Environment.OSVersion.Version.Major < tabcommess Then Return False
+        ' Systems with a major version below 10 are never reported as tablets.
+        If System.Environment.OSVersion.Version.Major < 10 Then Return False
         nTemp = GetSystemMetrics(SM_CONVERTIBLESLATEMODE)
         ' SM_CONVERTIBLESLATEMODE reads 0 in slate mode. Tablet mode needs both slate mode and a
         ' non-zero SM_TABLETPC.

@@ -126,11 +126,11 @@ Partial Public Class CLN__STD
                     ' "*" and no "|" are never matched.
                     If strTmp.Contains("*") Then
                         If strTmp.Contains("|") Then
-                            ' Padding to tabacmi lets Substring read strFile.Length - 2 characters
+                            ' Padding to 50 lets Substring read strFile.Length - 2 characters
                             ' from short lines. Characters from position 2 onward are compared
                             ' case-insensitively with strFile minus its first two characters, so
                             ' the first two characters of both are ignored.
-                            If strTmp.Split("|"c)(1).PadRight(tabacmi).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
+                            If strTmp.Split("|"c)(1).PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
                                 strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
                                 bPers = True
                                 '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
@@ -138,7 +138,7 @@ Partial Public Class CLN__STD
                             End If
                         End If
                     Else
-                        If strTmp.PadRight(tabacmi).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
+                        If strTmp.PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
                             strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
                             bPers = True
                             '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
@@ -157,7 +157,7 @@ Partial Public Class CLN__STD
                         strTmp = objSR.ReadLine
                         ' Unlike DLLMAP.INI, every line of this optional file is compared whole,
                         ' with no "*" handling.
-                        If strTmp.PadRight(tabacmi).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
+                        If strTmp.PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
                             strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
                             bPers = True
                             '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
