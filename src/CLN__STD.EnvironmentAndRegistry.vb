@@ -36,14 +36,14 @@ Partial Public Class CLN__STD
         ' Only a positive result is cached; a negative one repeats the path check on every call.
         If BUSIS Then Return True
 
-        Dim x As String = System.Windows.Forms.Application.ExecutablePath.ToLower
+        Dim strPath As String = System.Windows.Forms.Application.ExecutablePath.ToLower
         ' Contains on the lowercased path, so "c:\tools\mysbs.exe" also matches.
-        If x.Contains("sbs.exe") OrElse _
-           x.Contains("sbs64.exe") OrElse _
-           x.Contains("sbs_service.exe") OrElse _
-           x.Contains("sbs_service64.exe") OrElse _
-           x.Contains("sbs_core.exe") OrElse _
-           x.Contains("sbs_core64.exe") Then
+        If strPath.Contains("sbs.exe") OrElse _
+           strPath.Contains("sbs64.exe") OrElse _
+           strPath.Contains("sbs_service.exe") OrElse _
+           strPath.Contains("sbs_service64.exe") OrElse _
+           strPath.Contains("sbs_core.exe") OrElse _
+           strPath.Contains("sbs_core64.exe") Then
             BUSIS = True
             Return True
         End If
@@ -125,14 +125,7 @@ Partial Public Class CLN__STD
 
         Dim strValue As String = "-1"
 
-        Dim MachineApplication As String = ""
-        Dim MachineSubKey As String = ""
-
         Dim softwareName As String = ""
-
-        Dim envMachineName As String = "*"
-
-        Dim forceDOWNLOAD As Boolean = False
 
         Dim envNomePC As String = Environment.MachineName
         Dim envNomeUtente As String = Environment.UserName
@@ -221,16 +214,16 @@ Partial Public Class CLN__STD
                     ' and Android, System.Data.SQLite elsewhere. GetType is called with
                     ' throwOnError set, so a missing type raises an error rather than returning
                     ' Nothing.
-                    Dim [myClass] As Assembly = Nothing
+                    Dim asmProvider As Assembly = Nothing
 
                     If IOS Or ANDROID Then
-                        [myClass] = Assembly.LoadFrom("Mono.Data.Sqlite.dll")
-                        sqlconn = Activator.CreateInstance([myClass].GetType("Mono.Data.Sqlite.SqliteConnection", True, True))
-                        sqlcmd = Activator.CreateInstance([myClass].GetType("Mono.Data.Sqlite.SqliteCommand", True, True))
+                        asmProvider = Assembly.LoadFrom("Mono.Data.Sqlite.dll")
+                        sqlconn = Activator.CreateInstance(asmProvider.GetType("Mono.Data.Sqlite.SqliteConnection", True, True))
+                        sqlcmd = Activator.CreateInstance(asmProvider.GetType("Mono.Data.Sqlite.SqliteCommand", True, True))
                     Else
-                        [myClass] = Assembly.LoadFrom("System.Data.SQLite.dll")
-                        sqlconn = Activator.CreateInstance([myClass].GetType("System.Data.SQLite.SQLiteConnection", True, True))
-                        sqlcmd = Activator.CreateInstance([myClass].GetType("System.Data.SQLite.SQLiteCommand", True, True))
+                        asmProvider = Assembly.LoadFrom("System.Data.SQLite.dll")
+                        sqlconn = Activator.CreateInstance(asmProvider.GetType("System.Data.SQLite.SQLiteConnection", True, True))
+                        sqlcmd = Activator.CreateInstance(asmProvider.GetType("System.Data.SQLite.SQLiteCommand", True, True))
                     End If
                     sqlconn.ConnectionString = PrcConn
                 End If
@@ -393,14 +386,6 @@ Partial Public Class CLN__STD
     ''' </summary>
     Public Shared Sub SaveSettingReg(ByVal strkey1 As String, ByVal strkey2 As String, ByVal strValueName As String, ByVal strValue As String)
 
-        Dim strWait As String = "-1"
-        Dim MachineApplication As String = ""
-        Dim MachineSubKey As String = ""
-
-        Dim forceDOWNLOAD As Boolean = False
-
-        Dim envMachineName As String = "*"
-
         Dim envNomePC As String = Environment.MachineName
         Dim envNomeUtente As String = Environment.UserName
         Dim prcKey1 As String = strkey1
@@ -451,16 +436,16 @@ Partial Public Class CLN__STD
                     sqlconn = New SqlClient.SqlConnection(PrcConn)
                     sqlcmd = New SqlClient.SqlCommand()
                 Else
-                    Dim [myClass] As Reflection.Assembly = Nothing
+                    Dim asmProvider As Reflection.Assembly = Nothing
 
                     If IOS Or ANDROID Then
-                        [myClass] = Assembly.LoadFrom("Mono.Data.Sqlite.dll")
-                        sqlconn = Activator.CreateInstance([myClass].GetType("Mono.Data.Sqlite.SqliteConnection", True, True))
-                        sqlcmd = Activator.CreateInstance([myClass].GetType("Mono.Data.Sqlite.SqliteCommand", True, True))
+                        asmProvider = Assembly.LoadFrom("Mono.Data.Sqlite.dll")
+                        sqlconn = Activator.CreateInstance(asmProvider.GetType("Mono.Data.Sqlite.SqliteConnection", True, True))
+                        sqlcmd = Activator.CreateInstance(asmProvider.GetType("Mono.Data.Sqlite.SqliteCommand", True, True))
                     Else
-                        [myClass] = Assembly.LoadFrom("System.Data.SQLite.dll")
-                        sqlconn = Activator.CreateInstance([myClass].GetType("System.Data.SQLite.SQLiteConnection", True, True))
-                        sqlcmd = Activator.CreateInstance([myClass].GetType("System.Data.SQLite.SQLiteCommand", True, True))
+                        asmProvider = Assembly.LoadFrom("System.Data.SQLite.dll")
+                        sqlconn = Activator.CreateInstance(asmProvider.GetType("System.Data.SQLite.SQLiteConnection", True, True))
+                        sqlcmd = Activator.CreateInstance(asmProvider.GetType("System.Data.SQLite.SQLiteCommand", True, True))
                     End If
                     sqlconn.ConnectionString = PrcConn
                 End If

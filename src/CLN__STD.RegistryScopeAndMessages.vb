@@ -59,17 +59,17 @@ Partial Public Class CLN__STD
                 cnSetting = New SqlConnection(PrcConn)
                 cmdSQL = New SqlCommand
             Else
-                Dim thisAssembly As System.Reflection.Assembly = Nothing
+                Dim asmProvider As System.Reflection.Assembly = Nothing
                 If IOS Or ANDROID Then
                     'carico dinamicamente il provider mono
-                    thisAssembly = System.Reflection.Assembly.LoadFrom("Mono.Data.Sqlite.dll")
-                    cnSetting = Activator.CreateInstance(thisAssembly.GetType("Mono.Data.Sqlite.SqliteConnection", True, True))
-                    cmdSQL = Activator.CreateInstance(thisAssembly.GetType("Mono.Data.Sqlite.SqliteCommand", True, True))
+                    asmProvider = System.Reflection.Assembly.LoadFrom("Mono.Data.Sqlite.dll")
+                    cnSetting = Activator.CreateInstance(asmProvider.GetType("Mono.Data.Sqlite.SqliteConnection", True, True))
+                    cmdSQL = Activator.CreateInstance(asmProvider.GetType("Mono.Data.Sqlite.SqliteCommand", True, True))
                 Else
                     'carico dinamicamente il provider
-                    thisAssembly = System.Reflection.Assembly.LoadFrom("System.Data.SQLite.dll")
-                    cnSetting = Activator.CreateInstance(thisAssembly.GetType("System.Data.SQLite.SQLiteConnection", True, True))
-                    cmdSQL = Activator.CreateInstance(thisAssembly.GetType("System.Data.SQLite.SQLiteCommand", True, True))
+                    asmProvider = System.Reflection.Assembly.LoadFrom("System.Data.SQLite.dll")
+                    cnSetting = Activator.CreateInstance(asmProvider.GetType("System.Data.SQLite.SQLiteConnection", True, True))
+                    cmdSQL = Activator.CreateInstance(asmProvider.GetType("System.Data.SQLite.SQLiteCommand", True, True))
                 End If
                 cnSetting.ConnectionString = PrcConn
             End If

@@ -413,11 +413,8 @@ Partial Public Class CLN__STD
         Const ROUND_ERRORS As Double = 0.0000000001
         Dim dOre60 As Decimal = 0
         Dim dRet, dValoreFrazionario, dValoreIntero As Decimal
-        Dim strDebug As String = ""
-        Dim strDebug60 As String = ""
         Dim dMinutiDecimali As Decimal = 0
         Dim dMinutiInteri As Decimal = 0
-        Dim dDecimali As Integer = 0
 
         ' Decimal counts outside 1 to 8 fall back to 4.
         If nDecSuTempiDiba <= 0 Then nDecSuTempiDiba = 4
@@ -454,8 +451,6 @@ Partial Public Class CLN__STD
         Dim dValoreIntero, dValoreFrazionario As Decimal
         Dim dSecondi As Decimal = 0
         Dim dMinuti As Decimal = 0
-        Dim strDebug As String = ""
-        Dim str60 As String = ""
 
         ' Calcola la parte intera ed il secondi
         dValoreIntero = Fix(dValore)
@@ -643,7 +638,6 @@ Partial Public Class CLN__STD
 
 
     Public Shared Function CambiaPrefissoCampiDatatable(ByRef dttIn As System.Data.DataTable, ByVal strTableNameStd As String, ByVal strNewTableName As String, ByVal strPrefStd As String, ByVal strNewPref As String) As Boolean
-        Dim i As Integer = 0
         Dim nLenPref As Integer = 0
         Try
             ' Nothing is accepted and reported as success.
@@ -673,7 +667,6 @@ Partial Public Class CLN__STD
         Const SC_MANAGER_ACCESS As Integer = &HE0000000
 
         Dim ServiceDataBase As Integer = 0
-        Dim r As Integer = 0
         Try
             IsWindowsUser = True
             ' A non-zero handle means the service control manager opened with the requested

@@ -297,11 +297,11 @@ OutFnc:
     End Function
     <System.Diagnostics.DebuggerStepThrough()>
     Public Shared Function EstFineMese(ByVal strDatprec As String) As Boolean
-        Dim strDat As Date = CDate(strDatprec)
-        Dim strDatsuc As Date = DateAdd("d", 1, strDat)
+        Dim dtDat As Date = CDate(strDatprec)
+        Dim dtDatsuc As Date = DateAdd("d", 1, dtDat)
 
         ' The date is a month end exactly when the following day falls in another month.
-        If DatePart("m", strDat) = DatePart("m", strDatsuc) Then
+        If DatePart("m", dtDat) = DatePart("m", dtDatsuc) Then
             Return False
         Else
             Return True
@@ -383,12 +383,12 @@ OutFnc:
     ''' </summary>
     Public Shared Function CalcolaMD5(ByVal strTesto As String) As String
         Try
-            Dim x As New System.Text.UnicodeEncoding
-            Dim Keydata() As Byte = x.GetBytes(strTesto)
+            Dim objEncoding As New System.Text.UnicodeEncoding
+            Dim Keydata() As Byte = objEncoding.GetBytes(strTesto)
             Dim Hash As System.Security.Cryptography.MD5CryptoServiceProvider
             Hash = New System.Security.Cryptography.MD5CryptoServiceProvider
-            Dim x1() As Byte = Hash.ComputeHash(Keydata)
-            Return Convert.ToBase64String(x1)
+            Dim HashData() As Byte = Hash.ComputeHash(Keydata)
+            Return Convert.ToBase64String(HashData)
         Catch ex As Exception
             MsgBox("Error occuring in 'CLN__STD.CalcolaMD5'" & vbCrLf & "Error: " & ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Messaggio da " & IIf(FRIENDLY, "Friendly", "Bus.Net").ToString)
             Return ""
