@@ -1,4 +1,4 @@
-' J19 to J21: zip, keys and printers.
+' Zip, keys and printers.
 Public Class DeviceTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' J15: where the code runs, here a desktop test host off Windows.
+' Where the code runs, here a desktop test host off Windows.
 Public Class EnvironmentTests
 
     <Fact>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 
-' J11 to J14: translation files, error reports, version reports, batch log and trace.
+' Translation files, error reports, version reports, batch log and trace.
 Public Class LogTests
     Implements IDisposable
 

@@ -1,6 +1,6 @@
 Imports System.Data.SQLite
 
-' J10: the settings registry in the profile's SQLite database, in a batch run (messages go to the log).
+' The settings registry in the profile's SQLite database, in a batch run (messages go to the log).
 Public Class RegistryTests
     Implements IDisposable
 

@@ -1,7 +1,7 @@
 Imports System.Globalization
 Imports System.Threading
 
-' J1 to J9 and J16 to J18: the plain value functions of CLN__STD.
+' The plain value functions of CLN__STD.
 Public Class ValueTests
 
     Private Shared Sub UseCulture(strName As String)
