@@ -36,7 +36,7 @@ Partial Public Class CLN__STD
             Return True
          End If
 
-         strNomeClasse = objClasse.GetType.AssemblyQualifiedName.ToString()
+         strNomeClasse = objClasse.GetType.AssemblyQualifiedName
          intposizione = strNomeClasse.IndexOf(",")
          If intposizione = -1 Then intposizione = Len(strNomeClasse)
 
@@ -168,7 +168,7 @@ Partial Public Class CLN__STD
                   ' The statement verb sits in the first 15 characters, as in "The DELETE stat",
                   ' so DELETE, UPDATE and other (insert) conflicts are told apart. The message
                   ' must be at least 15 characters long.
-                  If sqlerror.Message.ToString.Substring(0, 15).ToUpper.IndexOf("DELETE") > -1 Then
+                  If sqlerror.Message.Substring(0, 15).ToUpper.IndexOf("DELETE") > -1 Then
                      strErrore = "ATTENZIONE: Impossibile cancellare il record:" & _
                                           " è referenziato in un'altra tabella"
                      bEsisteNOverificaVincolo = True
@@ -179,7 +179,7 @@ Partial Public Class CLN__STD
                         strErrore = strErrore & vbCrLf & "(Tabella: " & sqlerror.Message.Substring(intposizione + 7, sqlerror.Message.IndexOf("""", intposizione + 10) - (intposizione + 7)) & ")"  'MESSO A T 10
                      End If
                   Else
-                     If sqlerror.Message.ToString.Substring(0, 15).ToUpper.IndexOf("UPDATE") > -1 Then
+                     If sqlerror.Message.Substring(0, 15).ToUpper.IndexOf("UPDATE") > -1 Then
                         strErrore = "ATTENZIONE: Impossibile aggiornare il record: "
                      Else
                         strErrore = "ATTENZIONE: Impossibile inserire il record: "

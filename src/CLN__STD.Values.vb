@@ -79,7 +79,7 @@ Partial Public Class CLN__STD
                 ' Input is expected in Italian layout. Every point is dropped as a thousands mark
                 ' before each comma becomes the current decimal separator, so "1.234,5" gives
                 ' "1234.5" under en-US. Under it-IT the text is returned untouched.
-                Return strIn.Replace(".", "").Replace(",", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator.ToString)
+                Return strIn.Replace(".", "").Replace(",", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
             End If
         Catch
             Throw New Exception("BN__STD - IntSetNum: Il numero passato (" & strIn & ") non può essere convertito in formato numero nazionalizzato in base alle impostazioni del pannello di controllo di windows")
@@ -177,7 +177,7 @@ Partial Public Class CLN__STD
         ' The group separator is removed before the decimal separator becomes a point. In it-IT
         ' the group separator is itself a point, so swapping the two steps would delete the new
         ' decimal point. In it-IT, 1234,5 becomes "1234.5".
-        Return dIn.ToString.Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyGroupSeparator.ToString, "").Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator.ToString, ".")
+        Return dIn.ToString.Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyGroupSeparator, "").Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator, ".")
     End Function
     ''' <summary>
     ''' Funzione per fare i controlli e le conversioni giuste dei Decimal con punto , dalla casa prendendo spunto dal separatore delle migliaia della regione
@@ -189,7 +189,7 @@ Partial Public Class CLN__STD
     Public Shared Function CDblSQL(ByVal strIn As String) As String
         ' The same order rule applies: in it-IT "1.234,5" becomes "1234.5". The currency
         ' separators are used, not the number ones.
-        Return strIn.Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyGroupSeparator.ToString, "").Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator.ToString, ".")
+        Return strIn.Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyGroupSeparator, "").Replace(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator, ".")
     End Function
     ''' <summary>
     ''' Funzione per fare i controlli e le conversioni giuste per passare le stringhe alle stored
@@ -279,7 +279,7 @@ Partial Public Class CLN__STD
         Try
             Dim dData As DateTime = DateTime.Parse(strIn)
             ' DATEVALUE gets a day-first dd/MM/yyyy string with zero-padded day and month.
-            Return "DATEVALUE(""" & NTSCInt(dData.Day).ToString("00") & "/" & NTSCInt(dData.Month).ToString("00") & "/" & dData.Year & """)"
+            Return "DATEVALUE(""" & dData.Day.ToString("00") & "/" & dData.Month.ToString("00") & "/" & dData.Year & """)"
         Catch
             Throw New Exception("BN__STD - CDataSQLAccess: La data passata (" & strIn & ") non può essere convertita in formato SQL per MSAccess perchè non corretta")
         End Try
@@ -288,7 +288,7 @@ Partial Public Class CLN__STD
     Public Shared Function CDataSQLAccess(ByVal dtIn As DateTime) As String
         If dtIn = Nothing Then Return "null"
         Try
-            Return "DATEVALUE(""" & NTSCInt(dtIn.Day).ToString("00") & "/" & NTSCInt(dtIn.Month).ToString("00") & "/" & dtIn.Year & """)"
+            Return "DATEVALUE(""" & dtIn.Day.ToString("00") & "/" & dtIn.Month.ToString("00") & "/" & dtIn.Year & """)"
         Catch
             Throw New Exception("BN__STD - CDataSQLAccess: La data passata (" & dtIn.ToShortDateString & ") non può essere convertita in formato SQL per MSAccess perchè non corretta")
         End Try

@@ -79,7 +79,7 @@ Public Class Win32_Printer
                 Return value.ToString()
             ElseIf type Is GetType(PrinterStatus) Then
                 ' Accepts a member name or a number; a number outside 1 to 7 still converts.
-                Return CType([Enum].Parse(GetType(PrinterStatus), value.ToString()), PrinterStatus)
+                Return [Enum].Parse(GetType(PrinterStatus), value.ToString())
             End If
         End If
         Return Nothing
