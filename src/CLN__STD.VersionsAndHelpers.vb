@@ -120,32 +120,32 @@ Partial Public Class CLN__STD
             End If
             Try
                 Using objSR As New StreamReader(strServerDir & "\script\DLLMAP.INI")
-                Do While Not objSR.EndOfStream
-                    strTmp = objSR.ReadLine
-                    ' Lines containing "*" are only compared by their second "|" field. Lines with
-                    ' "*" and no "|" are never matched.
-                    If strTmp.Contains("*") Then
-                        If strTmp.Contains("|") Then
-                            ' Padding to 50 lets Substring read strFile.Length - 2 characters
-                            ' from short lines. Characters from position 2 onward are compared
-                            ' case-insensitively with strFile minus its first two characters, so
-                            ' the first two characters of both are ignored.
-                            If strTmp.Split("|"c)(1).PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
+                    Do While Not objSR.EndOfStream
+                        strTmp = objSR.ReadLine
+                        ' Lines containing "*" are only compared by their second "|" field. Lines with
+                        ' "*" and no "|" are never matched.
+                        If strTmp.Contains("*") Then
+                            If strTmp.Contains("|") Then
+                                ' Padding to 50 lets Substring read strFile.Length - 2 characters
+                                ' from short lines. Characters from position 2 onward are compared
+                                ' case-insensitively with strFile minus its first two characters, so
+                                ' the first two characters of both are ignored.
+                                If strTmp.Split("|"c)(1).PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
+                                    strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
+                                    bPers = True
+                                    '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
+                                    If bCustom Then GoTo OutFnc
+                                End If
+                            End If
+                        Else
+                            If strTmp.PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
                                 strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
                                 bPers = True
                                 '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
                                 If bCustom Then GoTo OutFnc
                             End If
                         End If
-                    Else
-                        If strTmp.PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
-                            strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
-                            bPers = True
-                            '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
-                            If bCustom Then GoTo OutFnc
-                        End If
-                    End If
-                Loop
+                    Loop
                 End Using
             Catch
 
@@ -153,17 +153,17 @@ Partial Public Class CLN__STD
             Try
                 If System.IO.File.Exists(strServerDir & "\script\DLLMAPEX.INI") = True Then
                     Using objSR As New StreamReader(strServerDir & "\script\DLLMAPEX.INI")
-                    Do While Not objSR.EndOfStream
-                        strTmp = objSR.ReadLine
-                        ' Unlike DLLMAP.INI, every line of this optional file is compared whole,
-                        ' with no "*" handling.
-                        If strTmp.PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
-                            strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
-                            bPers = True
-                            '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
-                            If bCustom Then GoTo OutFnc
-                        End If
-                    Loop
+                        Do While Not objSR.EndOfStream
+                            strTmp = objSR.ReadLine
+                            ' Unlike DLLMAP.INI, every line of this optional file is compared whole,
+                            ' with no "*" handling.
+                            If strTmp.PadRight(50).Substring(2, strFile.Length - 2).ToUpper = strFile.Substring(2).ToUpper Then
+                                strMsg = strMsg & "PERSONALIZZAZIONE: " & strTmp & vbCrLf
+                                bPers = True
+                                '.....Esco dalla procedura perchè non mi interessa isolare tutte le DLLBus.net che sono state chiamate nel programma per verificarne la personalizzazione
+                                If bCustom Then GoTo OutFnc
+                            End If
+                        Loop
                     End Using
                 End If
             Catch
